@@ -731,6 +731,36 @@ namespace Ex5DLL
                     [System.Runtime.InteropServices.InAttribute()]
                     short mID);
     }
+    
+    /// <summary>
+    /// The events of __ExLaser as .NET events. Adding a handler advises a sink helper on the
+    /// component's connection point through __ExLaser_EventProvider.
+    /// </summary>
+    [System.Runtime.InteropServices.ComEventInterfaceAttribute(typeof(__ExLaser), typeof(__ExLaser_EventProvider))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public interface __ExLaser_Event
+    {
+        event __ExLaser_WarmingupEventHandler Warmingup;
+        event __ExLaser_LaserRunningEventHandler LaserRunning;
+        event __ExLaser_MeasurementsEventHandler Measurements;
+        event __ExLaser_ValveStatusEventHandler ValveStatus;
+        event __ExLaser_ExtRepRateReadEventHandler ExtRepRateRead;
+        event __ExLaser_LaserMessengerEventHandler LaserMessenger;
+        event __ExLaser_PCIcardSelectEventHandler PCIcardSelect;
+        event __ExLaser_ExtStartStateEventHandler ExtStartState;
+        event __ExLaser_MotorSelectEventHandler MotorSelect;
+    }
+    
+    /// <summary>
+    /// The laser component as its callers create it: New ExLaser makes an ExLaserClass.
+    /// </summary>
+    [System.Runtime.InteropServices.ComImportAttribute()]
+    [System.Runtime.InteropServices.GuidAttribute("D4F21A1B-CB41-4ED4-B731-5FD41799025A")]
+    [System.Runtime.InteropServices.CoClassAttribute(typeof(ExLaserClass))]
+    public interface ExLaser : _ExLaser, __ExLaser_Event
+    {
+    }
 }
 
 #pragma warning restore CS1591

@@ -13,6 +13,10 @@ namespace Ex5DLL {
 
     
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void __ExLaser_ValveStatusEventHandler([System.Runtime.InteropServices.InAttribute()] short mValveState, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string mValveString);
+
+    
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void __ExLaser_MotorSelectEventHandler([System.Runtime.InteropServices.InAttribute()] short mMotorMode, [System.Runtime.InteropServices.InAttribute()] short mID);
 
     
