@@ -58,14 +58,14 @@ Public Class Registry
 
         Logger.Write("EnableOnDelay: " & delay)
         ' Only the registry changes. DelayEnableOn keeps its old value until Update rereads it.
-        Microsoft.Win32.Registry.SetValue(GEMScriptorRegistryDirectory & Hardware, Me.EnableOnDelay, delay, RegistryValueKind.String)
+        Microsoft.Win32.Registry.SetValue(GEMScriptorRegistryDirectory & Hardware, Me.EnableOnDelay, CStr(delay), RegistryValueKind.String)
 
     End Sub
 
     Sub UpdateMarkingFlag(ByVal MarkingFlag As Integer)
 
         Logger.Write("Marking flag: " & MarkingFlag)
-        Microsoft.Win32.Registry.SetValue(GEMScriptorRegistryDirectory & LaserRegistryDirectory, "MarkingFlag", MarkingFlag, RegistryValueKind.String)
+        Microsoft.Win32.Registry.SetValue(GEMScriptorRegistryDirectory & LaserRegistryDirectory, "MarkingFlag", CStr(MarkingFlag), RegistryValueKind.String)
 
     End Sub
 

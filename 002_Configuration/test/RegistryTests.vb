@@ -74,4 +74,24 @@ Public Class RegistryTests
         Assert.Equal(5000, settings.BlowerSwitchOffDelayMilliSeconds)
     End Sub
 
+    <Fact>
+    Public Sub UpdateEnableOnDelayIsReadBackByUpdate()
+        Dim settings As New Configuration.Registry
+
+        settings.UpdateEnableOnDelay(12)
+        Assert.Equal("12", Microsoft.Win32.Registry.GetValue(Hardware, "EnableOnDelay", Nothing))
+        settings.Update()
+
+        Assert.Equal(12, settings.DelayEnableOn)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateMarkingFlagStoresTheFlag()
+        Dim settings As New Configuration.Registry
+
+        settings.UpdateMarkingFlag(1)
+
+        Assert.Equal("1", Microsoft.Win32.Registry.GetValue(Laser, "MarkingFlag", Nothing))
+    End Sub
+
 End Class
