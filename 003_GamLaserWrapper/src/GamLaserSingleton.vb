@@ -8,6 +8,7 @@ Imports Microsoft.Practices.EnterpriseLibrary.Logging
 ''' synchronize also blocks GetInstance while it runs.
 ''' </summary>
 Public Class GamLaserSingleton
+   Implements IGamLaser
 
    Private Shared singleton As GamLaserSingleton
    Public Shared CoolingFanRunning As Boolean
@@ -146,7 +147,7 @@ Public Class GamLaserSingleton
    ''' Takes no lock itself; only EnableCoolingFan does. The cooling fan is switched on before
    ''' lasing starts.
    ''' </summary>
-   Public Sub Start()
+   Public Sub Start() Implements IGamLaser.Start, IGamLaser.Startlaser
        EnableCoolingFan()
        CoolingFanRunning = True
 
@@ -184,7 +185,7 @@ Public Class GamLaserSingleton
    ''' The order matters: blower ramp down, then LaserStop, then MotorOff. The lock is held for the
    ''' whole sequence, at least 1.1 s.
    ''' </summary>
-   Public Sub LaserStop()
+   Public Sub LaserStop() Implements IGamLaser.LaserStop
        SyncLock synchronize
            Logger.Write("Stopping Laser.")
            'LOWER BLOWER SPEED AND FAN SPEED -- STOPPING THE LASER DOES NOT STOP THEM. THUS THIS 
@@ -214,7 +215,7 @@ Public Class GamLaserSingleton
    ''' EX5BlowerStatus as written here is 3 while ramping down and 0 once the motor is off.
    ''' EnableBlower writes 2 at full speed.
    ''' </summary>
-   Public Sub DisableBlower()
+   Public Sub DisableBlower() Implements IGamLaser.DisableBlower
        SyncLock synchronize
            'We do not want to use MotorOff() because that draws power from the blower pump. Instead we 
            'do a slowdown, and then at the end switch motor off and reconfigure.
@@ -255,7 +256,7 @@ Public Class GamLaserSingleton
    ''' <summary>
    ''' Holds the lock for about 2.2 s: 1.1 s at slow, 1.1 s at medium, then fast.
    ''' </summary>
-   Public Sub EnableBlower()
+   Public Sub EnableBlower() Implements IGamLaser.EnableBlower
        SyncLock synchronize
            Logger.Write("Enabling intracavity blower")
            'This is used so that the blower ramps down SLOWLY if the config file has been screwed up and 
@@ -293,7 +294,7 @@ Public Class GamLaserSingleton
        End SyncLock
    End Sub
 
-   Public Sub EnableCoolingFan()
+   Public Sub EnableCoolingFan() Implements IGamLaser.EnableCoolingFan
        SyncLock synchronize
            ' Fanmode is set to 1 before every switch-on, not only in InitializeFan.
            EX5.Fanmode() = 1
@@ -303,7 +304,7 @@ Public Class GamLaserSingleton
        End SyncLock
    End Sub
 
-   Public Sub DisableCoolingFan()
+   Public Sub DisableCoolingFan() Implements IGamLaser.DisableCoolingFan
        SyncLock synchronize
            EX5.Fan(False)
            Logger.Write("Disabled cooling fan.")
@@ -316,7 +317,7 @@ Public Class GamLaserSingleton
    ''' Marks the laser as warmed up at once, without waiting for the warm-up callback to reach
    ''' zero.
    ''' </summary>
-   Public Sub SkipThyratronWarmUp()
+   Public Sub SkipThyratronWarmUp() Implements IGamLaser.SkipThyratronWarmUp
        SyncLock synchronize
            Logger.Write("Skipped thyratron warm up.")
            'SIMPLIFY TEST OF HARDWARE EM-WARE INTERACTION
@@ -330,7 +331,7 @@ Public Class GamLaserSingleton
 
 
    'GAS MANAGEMENT
-   Public Sub ThreePartialGasExchanges()
+   Public Sub ThreePartialGasExchanges() Implements IGamLaser.ThreePartialGasExchanges
        SyncLock synchronize
            ' Stops lasing only. The blower keeps its speed, and EX5LaserRunning is left to the
            ' messenger callback.
@@ -346,7 +347,7 @@ Public Class GamLaserSingleton
 
    End Sub
 
-   Public Sub SinglePartialGasExchange()
+   Public Sub SinglePartialGasExchange() Implements IGamLaser.SinglePartialGasExchange
        SyncLock synchronize
            If LaserIsON = True Then
                Logger.Write("User attempted to carry out gas exchange while laser was running. Laser will be switched off.")
@@ -379,7 +380,7 @@ Public Class GamLaserSingleton
    ''' <summary>
    ''' Runs four rounds of reads under the lock; the returned values are not kept.
    ''' </summary>
-   Public Sub QueryPressureAndTemperature()
+   Public Sub QueryPressureAndTemperature() Implements IGamLaser.QueryPressureAndTemperature
        SyncLock synchronize
            For j As Integer = 0 To 3
                ParameterMeasurements()
@@ -388,7 +389,7 @@ Public Class GamLaserSingleton
 
    End Sub
 
-   Public Sub HighVoltageSetPoint(ByVal setPoint As Single)
+   Public Sub HighVoltageSetPoint(ByVal setPoint As Single) Implements IGamLaser.HighVoltageSetPoint
        EX5.VoltSet() = setPoint
    End Sub
 
@@ -397,19 +398,19 @@ Public Class GamLaserSingleton
    ''' These readers don't take synchronize, so they answer while another thread holds it for a
    ''' ramp or a refill.
    ''' </summary>
-   Public Function VoltTest12() As Single
+   Public Function VoltTest12() As Single Implements IGamLaser.VoltTest12
        Return EX5.VoltTest12()
    End Function
 
-   Public Function PressMes() As Single
+   Public Function PressMes() As Single Implements IGamLaser.PressMes
        Return EX5.PressMes()
    End Function
 
-   Public Function TempMes() As Single
+   Public Function TempMes() As Single Implements IGamLaser.TempMes
        Return EX5.TempMes()
    End Function
 
-   Public Function ThyratronMes() As Single
+   Public Function ThyratronMes() As Single Implements IGamLaser.ThyratronMes
        Return EX5.ThyratronMes()
    End Function
 
