@@ -21,7 +21,7 @@ Module Program
             End If
             Return 0
         Catch ex As Exception
-            Console.WriteLine(ex.Message)
+            Console.Error.WriteLine(ex.Message)
             Return 1
         End Try
     End Function
