@@ -62,7 +62,7 @@ Public Class GamLaserSingleton
            Logger.Write("12 Volts supply: " & Math.Round(EX5.VoltTest12(), 2) & " Volts")
            ' Pressure is read twice, once for each unit, so the two figures on one line can come
            ' from different readings.
-           Logger.Write("Pressure:" & Convert.ToInt16(EX5.PressMes()) & " Torrs (" & Convert.ToInt16(EX5.PressMes() * 0.75) & " mbars)")
+           Logger.Write("Pressure:" & Convert.ToInt16(EX5.PressMes()) & " Torrs (" & Convert.ToInt16(EX5.PressMes() * 1.33322) & " mbars)")
            ' Temperature is also read twice; 20.0 °C logs as 68 °F.
            Logger.Write("Laser temperature:" & Format(Convert.ToDecimal(EX5.TempMes()), "##.0") & " °C (" & Format(Convert.ToDecimal(EX5.TempMes() * 9 / 5 + 32), "##") & "°F)")
            Logger.Write("Thyratron voltage: " & Math.Round(EX5.ThyratronMes(), 2) & " Volts")
@@ -87,9 +87,10 @@ Public Class GamLaserSingleton
            Logger.Write("Initialization of laser singleton finished.")
 
        Catch ex As Exception
-           ' Every failure above ends here, including a missing card. It is only logged, so
-           ' GetInstance still stores and returns the instance.
+           ' Every failure above ends here, including a missing card. It is logged and thrown on,
+           ' so GetInstance keeps no instance and the next call tries again.
            Logger.Write("Is the EX5DLL properly installed and registered? " & ex.Message)
+           Throw
        End Try
 
    End Sub
@@ -368,10 +369,10 @@ Public Class GamLaserSingleton
                EX5.LaserStop()
                LaserIsON = False
                Logger.Write("User attempted to carry out premix cylinder exchange while laser running. Laser is switched off.")
-
-               'NOT CODED IN LASERSOURCE SINCE IT IS USER-INITIATED FROM THE GEMSHELL TERMINAL
-               EX5.Pumpout()
            End If
+
+           'NOT CODED IN LASERSOURCE SINCE IT IS USER-INITIATED FROM THE GEMSHELL TERMINAL
+           EX5.Pumpout()
        End SyncLock
 
    End Sub

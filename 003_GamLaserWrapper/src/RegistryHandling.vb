@@ -2,9 +2,6 @@ Imports Microsoft.Win32
 
 Module RegistryHandling
 
-    'Global registry key to carry out all transactions 
-    Dim key As RegistryKey
-
 #Region "REG_Functions"
 
     ''' <summary>
@@ -22,8 +19,9 @@ Module RegistryHandling
     ''' </summary>
     Function REG_GetValue(ByVal DirName As String, ByVal name As String) As String
         'open key
-        key = Registry.CurrentUser.OpenSubKey(DirName)
-        Return key.GetValue(name)
+        Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(DirName)
+            Return key.GetValue(name)
+        End Using
     End Function
 
     ''' <summary>
@@ -32,8 +30,9 @@ Module RegistryHandling
     Sub REG_WriteKey(ByVal DirName As String, ByVal KeyName As String, ByVal KeyValue As String)
         'open key, write data
 
-        key = Registry.CurrentUser.CreateSubKey(DirName)
-        key.SetValue(KeyName, KeyValue)
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(DirName)
+            key.SetValue(KeyName, KeyValue)
+        End Using
 
     End Sub
 

@@ -1,5 +1,7 @@
 Imports Xunit
 Imports Microsoft.Win32
+Imports System.IO
+Imports System.Reflection
 Imports GamLaserWrapper
 
 Public Class GamLaserSingletonTests
@@ -93,6 +95,31 @@ Public Class GamLaserSingletonTests
         GamLaserSingleton.GetInstance().ReplacePremixCylinder()
 
         Assert.Equal("FALSE", LaserFixture.Value("EX5LaserRunning"))
+
+        ' With the laser off, the cylinder is pumped out all the same.
+        Dim output As New StringWriter, original = Console.Out
+        Console.SetOut(output)
+        Try
+            GamLaserSingleton.GetInstance().ReplacePremixCylinder()
+        Finally
+            Console.SetOut(original)
+        End Try
+        Assert.Contains("EX5 stand-in: Pumpout", output.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub AFailedInitialisationIsThrownAndNotKept()
+        Dim singleton = GetType(GamLaserSingleton).GetField("singleton", BindingFlags.NonPublic Or BindingFlags.Static)
+        Dim kept = singleton.GetValue(Nothing)
+        singleton.SetValue(Nothing, Nothing)
+        Registry.SetValue(LaserFixture.Laser, "LaserTotalPulseCount", "not a count")
+        Try
+            Assert.Throws(Of InvalidCastException)(Function() GamLaserSingleton.GetInstance())
+            Assert.Null(singleton.GetValue(Nothing))
+        Finally
+            Registry.SetValue(LaserFixture.Laser, "LaserTotalPulseCount", "1500")
+            singleton.SetValue(Nothing, kept)
+        End Try
     End Sub
 
     <Fact>
