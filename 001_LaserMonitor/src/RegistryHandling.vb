@@ -1,7 +1,6 @@
 Imports Microsoft.Win32
 
 Module RegistryHandling
-    Private key As RegistryKey
     Public Sub REG_GetAllValues()
         LaserTotalPulseCount = REG_GetValue(RegistryDirName, "LaserTotalPulseCount")
         LastGasExchangeTotalPulseCount = REG_GetValue(RegistryDirName, "LastGasExchangeTotalPulseCount")
@@ -9,14 +8,16 @@ Module RegistryHandling
 
     Public Function REG_GetValue(ByVal DirName As String, ByVal name As String) As String
         ' The folder must already exist; REG_WriteKey creates it.
-        key = Registry.CurrentUser.OpenSubKey(DirName)
-        Return key.GetValue(name)
+        Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(DirName)
+            Return key.GetValue(name)
+        End Using
     End Function
 
     Public Sub REG_WriteKey(ByVal DirName As String, ByVal KeyName As String, ByVal KeyValue As String)
         ' Creates the folder if absent, else opens it writable.
-        key = Registry.CurrentUser.CreateSubKey(DirName)
-        key.SetValue(KeyName, KeyValue)
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(DirName)
+            key.SetValue(KeyName, KeyValue)
+        End Using
     End Sub
 
     Public Sub REG_DelKey(ByVal DirName As String)
