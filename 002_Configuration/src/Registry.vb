@@ -81,6 +81,7 @@ Public Class Registry
         Logger.Write("Writing to registry: " & KeyName & " " & KeyValue)
         If Not (key Is Nothing) Then
             key.SetValue(KeyName, KeyValue)
+            key.Close()
         Else
             Throw New ArgumentException(ERROR_MESSAGE_REGISTRY_KEY_INSTALLED)
         End If
@@ -177,9 +178,8 @@ Public Class Registry
         ' accepted.
         DelayEnableOn = Convert.ToInt32(Microsoft.Win32.Registry.GetValue(GEMScriptorRegistryDirectory & Hardware, EnableOnDelay, DEFAULT_ENABLE_ON_DELAY))
         Password = CStr(Microsoft.Win32.Registry.GetValue(GEMScriptorRegistryDirectory & Administration, PasswordKey, DEFAULT_PASSWORD))
-        ' Assigns the field directly, so the property's positive-only check does not apply to the
-        ' stored value.
-        SetTemperature = Convert.ToDecimal(Microsoft.Win32.Registry.GetValue(GEMScriptorRegistryDirectory & LaserRegistryDirectory, SetTemperatureKey, DEFAULT_SET_TEMPERATURE))
+        ' Zero or negative values, or a missing key, keep the previous temperature.
+        LaserHeadSetTemperature = Convert.ToDecimal(Microsoft.Win32.Registry.GetValue(GEMScriptorRegistryDirectory & LaserRegistryDirectory, SetTemperatureKey, DEFAULT_SET_TEMPERATURE))
 
     End Sub
 
