@@ -9,12 +9,12 @@ namespace Ex5DLL
     /// <summary>
     /// Dual COM interface for the laser component. Calls are dispatched by the DispId values, not
     /// by declaration order, so reordering members is harmless, but changing a DispId breaks the
-    /// binding to the component. TypeLibType 4304 is the flag set the type library gives this
-    /// interface. It must stay as it is or the runtime's view of the interface changes.
+    /// binding to the component. The TypeLibType flags are the set the type library gives this
+    /// interface. They must stay as they are or the runtime's view of the interface changes.
     /// </summary>
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("D4F21A1B-CB41-4ED4-B731-5FD41799025A")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4304)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface _ExLaser
     {
         
@@ -612,15 +612,15 @@ namespace Ex5DLL
     public delegate void __ExLaser_LaserMessengerEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string mLaserMessage);
     
     /// <summary>
-    /// Source (event) interface of the laser component. InterfaceType 2 marks it as a pure
+    /// Source (event) interface of the laser component. InterfaceIsIDispatch marks it as a pure
     /// IDispatch interface, so the component raises events by DispId (1 to 9). Each event method
     /// here must keep its DispId and parameter types, or the sink that handles it will not be found
     /// or will get wrong arguments.
     /// </summary>
     [System.Runtime.InteropServices.ComImportAttribute()]
-    [System.Runtime.InteropServices.InterfaceTypeAttribute(((short)(2)))]
+    [System.Runtime.InteropServices.InterfaceTypeAttribute(ComInterfaceType.InterfaceIsIDispatch)]
     [System.Runtime.InteropServices.GuidAttribute("2E19E969-1DE9-44EE-BDD8-CB51C88E2A60")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4240)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface __ExLaser
     {
         
@@ -737,7 +737,7 @@ namespace Ex5DLL
     /// component's connection point through __ExLaser_EventProvider.
     /// </summary>
     [System.Runtime.InteropServices.ComEventInterfaceAttribute(typeof(__ExLaser), typeof(__ExLaser_EventProvider))]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public interface __ExLaser_Event
     {
