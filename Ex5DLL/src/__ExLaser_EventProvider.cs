@@ -29,31 +29,12 @@ namespace Ex5DLL
         {
             System.Runtime.InteropServices.ComTypes.IConnectionPoint pCP = default(System.Runtime.InteropServices.ComTypes.IConnectionPoint);
             System.Guid g;
-            // Interface id of the outgoing event interface. Guid(byte[]) reads the first three
-            // groups little-endian, so this array is not in the same order as the usual text form
-            // of the id.
-            byte[] bytes = new byte[16];
-            bytes[0] = ((byte)105);
-            bytes[1] = ((byte)233);
-            bytes[2] = ((byte)25);
-            bytes[3] = ((byte)46);
-            bytes[4] = ((byte)233);
-            bytes[5] = ((byte)29);
-            bytes[6] = ((byte)238);
-            bytes[7] = ((byte)68);
-            bytes[8] = ((byte)189);
-            bytes[9] = ((byte)216);
-            bytes[10] = ((byte)203);
-            bytes[11] = ((byte)81);
-            bytes[12] = ((byte)200);
-            bytes[13] = ((byte)142);
-            bytes[14] = ((byte)42);
-            bytes[15] = ((byte)96);
-            g = new System.Guid(bytes);
+            // Interface id of the outgoing event interface.
+            g = typeof(__ExLaser).GUID;
             // If the container does not expose this interface, the call fails with a COMException.
             // m_ConnectionPoint then stays null, and the next add retries the lookup.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out pCP);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pCP));
+            this.m_ConnectionPoint = pCP;
             // This is created after the lookup succeeds, so a failed lookup leaves the list null
             // as well.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -138,7 +119,7 @@ namespace Ex5DLL
                             // Delegate.Equals compares target and method, so a new delegate built
                             // from the same method and instance matches the stored one.
                             if (((h.m_WarmingupDelegate != null)
-                                        && ((((System.Delegate)(h.m_WarmingupDelegate)).Equals(value) == true))))
+                                        && h.m_WarmingupDelegate.Equals(value)))
                             {
                                 // The helper leaves the list before Unadvise. If Unadvise throws,
                                 // the list no longer holds it.
@@ -232,7 +213,7 @@ namespace Ex5DLL
                         {
                             h = (__ExLaser_SinkHelper)(m_aEventSinkHelpers[i]);
                             if (((h.m_LaserRunningDelegate != null)
-                                        && ((((System.Delegate)(h.m_LaserRunningDelegate)).Equals(value) == true))))
+                                        && h.m_LaserRunningDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(h.m_dwCookie);
@@ -313,7 +294,7 @@ namespace Ex5DLL
                         {
                             h = (__ExLaser_SinkHelper)(m_aEventSinkHelpers[i]);
                             if (((h.m_MeasurementsDelegate != null)
-                                        && ((((System.Delegate)(h.m_MeasurementsDelegate)).Equals(value) == true))))
+                                        && h.m_MeasurementsDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(h.m_dwCookie);
@@ -394,7 +375,7 @@ namespace Ex5DLL
                         {
                             h = (__ExLaser_SinkHelper)(m_aEventSinkHelpers[i]);
                             if (((h.m_ValveStatusDelegate != null)
-                                        && ((((System.Delegate)(h.m_ValveStatusDelegate)).Equals(value) == true))))
+                                        && h.m_ValveStatusDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(h.m_dwCookie);
@@ -475,7 +456,7 @@ namespace Ex5DLL
                         {
                             h = (__ExLaser_SinkHelper)(m_aEventSinkHelpers[i]);
                             if (((h.m_ExtRepRateReadDelegate != null)
-                                        && ((((System.Delegate)(h.m_ExtRepRateReadDelegate)).Equals(value) == true))))
+                                        && h.m_ExtRepRateReadDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(h.m_dwCookie);
@@ -556,7 +537,7 @@ namespace Ex5DLL
                         {
                             h = (__ExLaser_SinkHelper)(m_aEventSinkHelpers[i]);
                             if (((h.m_LaserMessengerDelegate != null)
-                                        && ((((System.Delegate)(h.m_LaserMessengerDelegate)).Equals(value) == true))))
+                                        && h.m_LaserMessengerDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(h.m_dwCookie);
@@ -637,7 +618,7 @@ namespace Ex5DLL
                         {
                             h = (__ExLaser_SinkHelper)(m_aEventSinkHelpers[i]);
                             if (((h.m_PCIcardSelectDelegate != null)
-                                        && ((((System.Delegate)(h.m_PCIcardSelectDelegate)).Equals(value) == true))))
+                                        && h.m_PCIcardSelectDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(h.m_dwCookie);
@@ -718,7 +699,7 @@ namespace Ex5DLL
                         {
                             h = (__ExLaser_SinkHelper)(m_aEventSinkHelpers[i]);
                             if (((h.m_ExtStartStateDelegate != null)
-                                        && ((((System.Delegate)(h.m_ExtStartStateDelegate)).Equals(value) == true))))
+                                        && h.m_ExtStartStateDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(h.m_dwCookie);
@@ -799,7 +780,7 @@ namespace Ex5DLL
                         {
                             h = (__ExLaser_SinkHelper)(m_aEventSinkHelpers[i]);
                             if (((h.m_MotorSelectDelegate != null)
-                                        && ((((System.Delegate)(h.m_MotorSelectDelegate)).Equals(value) == true))))
+                                        && h.m_MotorSelectDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(h.m_dwCookie);
@@ -832,9 +813,9 @@ namespace Ex5DLL
         /// IConnectionPointContainer. No connection is made here; that is deferred to the first
         /// add.
         /// </summary>
-        public __ExLaser_EventProvider(object a)
+        public __ExLaser_EventProvider(object source)
         {
-            m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(a));
+            m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(source));
         }
 
         /// <summary>
