@@ -34,21 +34,21 @@ namespace Ex5DLL {
         public int m_dwCookie;
         
         /// <summary>
-        /// With no handler set, b keeps the value the caller passed, so whatever the COM side
+        /// With no handler set, Cancel keeps the value the caller passed, so whatever the COM side
         /// supplied comes back unchanged.
         /// </summary>
-        public void Warmingup(float a, ref bool b) {
+        public void Warmingup(float WarmingTime, ref bool Cancel) {
             if ((this.m_WarmingupDelegate != null)) {
-                // Passed by ref so a handler's change to b reaches the COM caller when this method
-                // returns.
-                this.m_WarmingupDelegate(a, ref b) ;
+                // Passed by ref so a handler's change to Cancel reaches the COM caller when this
+                // method returns.
+                this.m_WarmingupDelegate(WarmingTime, ref Cancel) ;
                 return;
             }
         }
         
-        public void LaserRunning(int a, float b) {
+        public void LaserRunning(int mPulseNum, float mEnergy) {
             if ((this.m_LaserRunningDelegate != null)) {
-                this.m_LaserRunningDelegate(a, b) ;
+                this.m_LaserRunningDelegate(mPulseNum, mEnergy) ;
                 return;
             }
         }
@@ -56,55 +56,55 @@ namespace Ex5DLL {
         /// <summary>
         /// Each event is dropped without error when its field is null.
         /// </summary>
-        public void Measurements(float a, float b, float c, float d, float e) {
+        public void Measurements(float mtemp, float mPressure, float mHVoltage, float mFillVolts, float mVoltTest) {
             if ((this.m_MeasurementsDelegate != null)) {
-                this.m_MeasurementsDelegate(a, b, c, d, e) ;
+                this.m_MeasurementsDelegate(mtemp, mPressure, mHVoltage, mFillVolts, mVoltTest) ;
                 return;
             }
         }
         
-        public void ValveStatus(short a, string b) {
+        public void ValveStatus(short mValveState, string mValveString) {
             if ((this.m_ValveStatusDelegate != null)) {
-                this.m_ValveStatusDelegate(a, b) ;
+                this.m_ValveStatusDelegate(mValveState, mValveString) ;
                 return;
             }
         }
         
-        public void ExtRepRateRead(int a, string b) {
+        public void ExtRepRateRead(int mExtRepRate, string Msg) {
             if ((this.m_ExtRepRateReadDelegate != null)) {
-                this.m_ExtRepRateReadDelegate(a, b) ;
+                this.m_ExtRepRateReadDelegate(mExtRepRate, Msg) ;
                 return;
             }
         }
         
-        public void LaserMessenger(string a) {
+        public void LaserMessenger(string mLaserMessage) {
             if ((this.m_LaserMessengerDelegate != null)) {
-                this.m_LaserMessengerDelegate(a) ;
+                this.m_LaserMessengerDelegate(mLaserMessage) ;
                 return;
             }
         }
         
         /// <summary>
-        /// Whatever a handler writes to a is copied back to the caller; with no handler the value
-        /// stays as passed in.
+        /// Whatever a handler writes to mlstDeviceIndex is copied back to the caller; with no
+        /// handler the value stays as passed in.
         /// </summary>
-        public void PCIcardSelect(ref short a) {
+        public void PCIcardSelect(ref short mlstDeviceIndex) {
             if ((this.m_PCIcardSelectDelegate != null)) {
-                this.m_PCIcardSelectDelegate(ref a) ;
+                this.m_PCIcardSelectDelegate(ref mlstDeviceIndex) ;
                 return;
             }
         }
         
-        public void ExtStartState(bool a) {
+        public void ExtStartState(bool mExtStartFlag) {
             if ((this.m_ExtStartStateDelegate != null)) {
-                this.m_ExtStartStateDelegate(a) ;
+                this.m_ExtStartStateDelegate(mExtStartFlag) ;
                 return;
             }
         }
         
-        public void MotorSelect(short a, short b) {
+        public void MotorSelect(short mMotorMode, short mID) {
             if ((this.m_MotorSelectDelegate != null)) {
-                this.m_MotorSelectDelegate(a, b) ;
+                this.m_MotorSelectDelegate(mMotorMode, mID) ;
                 return;
             }
         }
