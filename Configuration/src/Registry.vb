@@ -13,7 +13,7 @@ Public Class Registry
     Private ERROR_MESSAGE_REGISTRY_KEY_INSTALLED As String = "Please ensure that the appropriate registry keys have been installed."
     Private ERROR_MESSAGE_ILLEGAL_DELAY As String = "Please pass an enable on delay value strictly larger than zero, not: "
 
-    Private fanDelay As Integer
+    Private blowerSwitchOffDelay As Integer
     Private servicePassword As String
     Private engraveStartDelay As Integer = 0
     Private SetTemperature As Decimal
@@ -40,7 +40,7 @@ Public Class Registry
     ''' <summary>
     ''' Milliseconds: 60000 is 60 seconds.
     ''' </summary>
-    Private DEFAULT_FAN_SWITCH_OFF_DELAY As String = "60000"
+    Private DEFAULT_BLOWER_SWITCH_OFF_DELAY As String = "60000"
     Private DEFAULT_ENABLE_ON_DELAY As String = "8"
     Private DEFAULT_PASSWORD As String = "YOUR_SERVICE_PASSWORD"
 
@@ -121,12 +121,12 @@ Public Class Registry
 
     Public Property BlowerSwitchOffDelayMilliSeconds() As Integer
         Get
-            Return fanDelay
+            Return blowerSwitchOffDelay
         End Get
         Set(ByVal value As Integer)
             ' Zero or negative values are dropped silently and the previous value is kept.
             If value > 0 Then
-                fanDelay = value
+                blowerSwitchOffDelay = value
             End If
 
         End Set
@@ -170,7 +170,7 @@ Public Class Registry
         GalilIPAddress = CStr(Microsoft.Win32.Registry.GetValue(GalilRegistryDirectory, GalilIPKey, [String].Empty))
         ' A missing key yields Nothing, which converts to 0. The setter ignores 0, so the delay
         ' keeps its previous value.
-        BlowerSwitchOffDelayMilliSeconds = Convert.ToInt32(Microsoft.Win32.Registry.GetValue(GEMScriptorRegistryDirectory & LaserRegistryDirectory, BlowerSwitchOffDelayMilliSecondsKey, DEFAULT_FAN_SWITCH_OFF_DELAY))
+        BlowerSwitchOffDelayMilliSeconds = Convert.ToInt32(Microsoft.Win32.Registry.GetValue(GEMScriptorRegistryDirectory & LaserRegistryDirectory, BlowerSwitchOffDelayMilliSecondsKey, DEFAULT_BLOWER_SWITCH_OFF_DELAY))
         ' Convert.ToBoolean matches "true" or "false" ignoring case and throws FormatException on
         ' any other text. A missing key gives False.
         GamLaserPresent = Convert.ToBoolean(Microsoft.Win32.Registry.GetValue(GEMScriptorRegistryDirectory & LaserRegistryDirectory, GamLaserPresentKey, DEFAULT_GAM_LASER_PRESENT))
