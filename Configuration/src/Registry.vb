@@ -167,7 +167,7 @@ Public Class Registry
         ' GetValue returns Nothing when the Galil key is missing and String.Empty when only the
         ' value is missing. Either way the setter throws, so construction fails and the later
         ' values are not read.
-        GalilIPAddress = CStr(Microsoft.Win32.Registry.GetValue(GalilRegistryDirectory, GalilIPKey, [String].Empty))
+        GalilIPAddress = CStr(Microsoft.Win32.Registry.GetValue(GalilRegistryDirectory, GalilIPKey, String.Empty))
         ' A missing key yields Nothing, which converts to 0. The setter ignores 0, so the delay
         ' keeps its previous value.
         BlowerSwitchOffDelayMilliSeconds = Convert.ToInt32(Microsoft.Win32.Registry.GetValue(GEMScriptorRegistryDirectory & LaserRegistryDirectory, BlowerSwitchOffDelayMilliSecondsKey, DEFAULT_BLOWER_SWITCH_OFF_DELAY))
