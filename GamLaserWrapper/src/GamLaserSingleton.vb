@@ -357,7 +357,7 @@ Public Class GamLaserSingleton
                Logger.Write("User attempted to carry out gas exchange while laser was running. Laser is switched off.")
            End If
 
-           GAS_SinglePartialGasExchanges()
+           GAS_SinglePartialGasExchange()
        End SyncLock
 
    End Sub
@@ -508,7 +508,7 @@ Public Class GamLaserSingleton
        Logger.Write("Partial gas exchange, step#3 finished")
    End Sub
 
-   Private Sub GAS_SinglePartialGasExchanges()
+   Private Sub GAS_SinglePartialGasExchange()
        Logger.Write("Single gas exchange requested ; last one was carried out " & LaserTotalPulseCount - LastGasExchangeTotalPulseCount & " shots ago")
 
        REG_WriteKey(RegistryDirName, "LastGasExchangeTotalPulseCount", LaserTotalPulseCount)
