@@ -2,6 +2,12 @@ Imports Microsoft.Win32
 
 Module RegistryHandling
 
+    ''' <summary>
+    ''' The warm-up and run threads write at the same time as the caller's thread. Mono's registry
+    ''' drops every open handle to a key when one of them is closed, so reads and writes take turns.
+    ''' </summary>
+    Private ReadOnly registryLock As New Object()
+
 #Region "REG_Functions"
 
     ''' <summary>
@@ -19,9 +25,11 @@ Module RegistryHandling
     ''' </summary>
     Function REG_GetValue(ByVal DirName As String, ByVal name As String) As String
         'open key
-        Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(DirName)
-            Return key.GetValue(name)
-        End Using
+        SyncLock registryLock
+            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(DirName)
+                Return key.GetValue(name)
+            End Using
+        End SyncLock
     End Function
 
     ''' <summary>
@@ -30,9 +38,11 @@ Module RegistryHandling
     Sub REG_WriteKey(ByVal DirName As String, ByVal KeyName As String, ByVal KeyValue As String)
         'open key, write data
 
-        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(DirName)
-            key.SetValue(KeyName, KeyValue)
-        End Using
+        SyncLock registryLock
+            Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(DirName)
+                key.SetValue(KeyName, KeyValue)
+            End Using
+        End SyncLock
 
     End Sub
 
